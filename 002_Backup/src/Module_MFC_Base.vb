@@ -1010,6 +1010,191 @@ MFC_LtGt_Error:
 
     End Function
 
+    ''' <summary>
+    ''' 获取以「\」结尾的文件夹路径
+    ''' </summary>
+    ''' <param name="Path">文件夹路径</param>
+    ''' <returns>返回以一个「\」结尾的文件夹路径</returns>
+    Public Function MFC_FullPath(ByVal Path As String) As String
+        On Error GoTo MFC_FullPath_Error
+        MFC_FullPath = ""
+
+        ' Every trailing "\" is dropped and exactly one put back, so "C:\A" and "C:\A\" both give
+        ' "C:\A\", ready for a file or folder name to be appended.
+        MFC_FullPath = Path.TrimEnd("\"c) & "\"
+
+        Exit Function
+MFC_FullPath_Error:
+
+    End Function
+
+    ''' <summary>
+    ''' 判断文件夹是否存在
+    ''' </summary>
+    ''' <param name="Path">文件夹路径</param>
+    ''' <returns>Boolean:存在返回 True,不存在返回 False</returns>
+    Public Function MFC_FolderExists(ByVal Path As String) As Boolean
+        On Error GoTo MFC_FolderExists_Error
+        MFC_FolderExists = False
+
+        MFC_FolderExists = Directory.Exists(Path)
+
+        Exit Function
+MFC_FolderExists_Error:
+
+    End Function
+
+    ''' <summary>
+    ''' 判断文件是否存在
+    ''' </summary>
+    ''' <param name="Path">文件路径</param>
+    ''' <returns>Boolean:存在返回 True,不存在返回 False</returns>
+    Public Function MFC_FileExists(ByVal Path As String) As Boolean
+        On Error GoTo MFC_FileExists_Error
+        MFC_FileExists = False
+
+        MFC_FileExists = File.Exists(Path)
+
+        Exit Function
+MFC_FileExists_Error:
+
+    End Function
+
+    ''' <summary>
+    ''' 创建文件夹,包括所有不存在的上级文件夹
+    ''' </summary>
+    ''' <param name="Path">文件夹路径</param>
+    ''' <param name="Error_Prompt">当出错时:默认不执行错误提示 False,执行错误提示 True</param>
+    ''' <returns>Boolean:成功返回 True,失败返回 False</returns>
+    Public Function MFC_CreatePath(ByVal Path As String, Optional ByVal Error_Prompt As Boolean = False) As Boolean
+        On Error GoTo MFC_CreatePath_Error
+        Dim Error_Reason As String
+        MFC_CreatePath = False
+
+        Directory.CreateDirectory(Path)
+
+        Return True
+MFC_CreatePath_Error:
+
+        Error_Reason = Err.Description
+        If Error_Prompt = True Then
+            MsgBox("函数 MFC_CreatePath() 在创建文件夹" & MFC_Mark(Path) & "时出错，" & Error_Reason, MsgBoxStyle.Exclamation, Title_Normal)
+        End If
+
+    End Function
+
+    ''' <summary>
+    ''' 删除文件
+    ''' </summary>
+    ''' <param name="Path">文件路径</param>
+    ''' <param name="To_RecycleBin">是否放入回收站:默认直接删除 False,放入回收站 True</param>
+    ''' <param name="Error_Prompt">当出错时:默认不执行错误提示 False,执行错误提示 True</param>
+    ''' <returns>Boolean:成功返回 True,失败返回 False</returns>
+    Public Function MFC_DeleteFile(ByVal Path As String, Optional ByVal To_RecycleBin As Boolean = False, Optional ByVal Error_Prompt As Boolean = False) As Boolean
+        On Error GoTo MFC_DeleteFile_Error
+        Dim Error_Reason As String
+        MFC_DeleteFile = False
+
+        If To_RecycleBin = True Then
+            My.Computer.FileSystem.DeleteFile(Path, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+        Else
+            File.Delete(Path)
+        End If
+
+        Return True
+MFC_DeleteFile_Error:
+
+        Error_Reason = Err.Description
+        If Error_Prompt = True Then
+            MsgBox("函数 MFC_DeleteFile() 在删除文件" & MFC_Mark(Path) & "时出错，" & Error_Reason, MsgBoxStyle.Exclamation, Title_Normal)
+        End If
+
+    End Function
+
+    ''' <summary>
+    ''' 复制文件
+    ''' </summary>
+    ''' <param name="Source">源文件路径</param>
+    ''' <param name="Target">目标文件路径,该文件必须不存在</param>
+    ''' <param name="Error_Prompt">当出错时:默认不执行错误提示 False,执行错误提示 True</param>
+    ''' <returns>Boolean:成功返回 True,失败返回 False</returns>
+    Public Function MFC_CopyFile(ByVal Source As String, ByVal Target As String, Optional ByVal Error_Prompt As Boolean = False) As Boolean
+        On Error GoTo MFC_CopyFile_Error
+        Dim Error_Reason As String
+        MFC_CopyFile = False
+
+        ' An existing target is not overwritten; callers delete it first.
+        File.Copy(Source, Target)
+
+        Return True
+MFC_CopyFile_Error:
+
+        Error_Reason = Err.Description
+        If Error_Prompt = True Then
+            MsgBox("函数 MFC_CopyFile() 在复制文件" & MFC_Mark(Source) & "时出错，" & Error_Reason, MsgBoxStyle.Exclamation, Title_Normal)
+        End If
+
+    End Function
+
+    ''' <summary>
+    ''' 向 INI 文件的指定节写入键值
+    ''' </summary>
+    ''' <param name="Section">节名称</param>
+    ''' <param name="Key">键名称</param>
+    ''' <param name="Value">键值</param>
+    ''' <param name="File">INI 文件路径,不存在时自动创建</param>
+    ''' <param name="Error_Prompt">当出错时:默认不执行错误提示 False,执行错误提示 True</param>
+    ''' <returns>Boolean:成功返回 True,失败返回 False</returns>
+    Public Function MFC_PutINI(ByVal Section As String, ByVal Key As String, ByVal Value As String, ByVal File As String, Optional ByVal Error_Prompt As Boolean = False) As Boolean
+        On Error GoTo MFC_PutINI_Error
+        Dim Error_Reason As String
+        Dim Lines As New List(Of String), Line As String, A As Integer
+        Dim Section_Index As Integer = -1, Key_Index As Integer = -1, Insert_Index As Integer = -1
+        MFC_PutINI = False
+
+        If IO.File.Exists(File) = True Then Lines.AddRange(IO.File.ReadAllLines(File, Encoding.Default))
+
+        ' Names compare without regard to case. Within the section, a new key goes after its last
+        ' non-blank line; the search stops at the next section.
+        For A = 0 To Lines.Count - 1
+            Line = Trim(Lines(A))
+            If Left(Line, 1) = "[" Then
+                If Section_Index >= 0 Then Exit For
+                If StrComp(Line, "[" & Section & "]", CompareMethod.Text) = 0 Then
+                    Section_Index = A
+                    Insert_Index = A + 1
+                End If
+            ElseIf Section_Index >= 0 And Line <> "" Then
+                Insert_Index = A + 1
+                If StrComp(Trim(MFC_TextCompart(Line, 1, "=")), Key, CompareMethod.Text) = 0 Then
+                    Key_Index = A
+                    Exit For
+                End If
+            End If
+        Next
+
+        If Key_Index >= 0 Then
+            Lines(Key_Index) = Key & "=" & Value
+        Else
+            If Section_Index < 0 Then
+                Lines.Add("[" & Section & "]")
+                Insert_Index = Lines.Count
+            End If
+            Lines.Insert(Insert_Index, Key & "=" & Value)
+        End If
+
+        IO.File.WriteAllLines(File, Lines, Encoding.Default)
+
+        Return True
+MFC_PutINI_Error:
+
+        Error_Reason = Err.Description
+        If Error_Prompt = True Then
+            MsgBox("函数 MFC_PutINI() 在写入文件" & MFC_Mark(File) & "时出错，" & Error_Reason, MsgBoxStyle.Exclamation, Title_Normal)
+        End If
+
+    End Function
+
 #End Region
 
 End Module
