@@ -1149,22 +1149,20 @@ MFC_CopyFile_Error:
         On Error GoTo MFC_PutINI_Error
         Dim Error_Reason As String
         Dim Lines As New List(Of String), Line As String, A As Integer
-        Dim Section_Index As Integer = -1, Key_Index As Integer = -1, Insert_Index As Integer = -1
+        Dim Key_Index As Integer = -1, Insert_Index As Integer = -1
         MFC_PutINI = False
 
         If IO.File.Exists(File) = True Then Lines.AddRange(IO.File.ReadAllLines(File, Encoding.Default))
 
-        ' Names compare without regard to case. Within the section, a new key goes after its last
-        ' non-blank line; the search stops at the next section.
+        ' Names compare without regard to case. Insert_Index stays -1 until the section is found;
+        ' within it, a new key goes after its last non-blank line, and the search stops at the next
+        ' section.
         For A = 0 To Lines.Count - 1
             Line = Trim(Lines(A))
             If Left(Line, 1) = "[" Then
-                If Section_Index >= 0 Then Exit For
-                If StrComp(Line, "[" & Section & "]", CompareMethod.Text) = 0 Then
-                    Section_Index = A
-                    Insert_Index = A + 1
-                End If
-            ElseIf Section_Index >= 0 And Line <> "" Then
+                If Insert_Index >= 0 Then Exit For
+                If StrComp(Line, "[" & Section & "]", CompareMethod.Text) = 0 Then Insert_Index = A + 1
+            ElseIf Insert_Index >= 0 And Line <> "" Then
                 Insert_Index = A + 1
                 If StrComp(Trim(MFC_TextCompart(Line, 1, "=")), Key, CompareMethod.Text) = 0 Then
                     Key_Index = A
@@ -1176,7 +1174,7 @@ MFC_CopyFile_Error:
         If Key_Index >= 0 Then
             Lines(Key_Index) = Key & "=" & Value
         Else
-            If Section_Index < 0 Then
+            If Insert_Index < 0 Then
                 Lines.Add("[" & Section & "]")
                 Insert_Index = Lines.Count
             End If
