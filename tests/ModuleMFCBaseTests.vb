@@ -51,6 +51,17 @@ Public Class ModuleMFCBaseTests
     End Sub
 
     <Fact>
+    Public Sub ImageMD5HashesOnlyTheImageData()
+        Dim Png As New MemoryStream
+        Call New Bitmap(40, 38).Save(Png, Imaging.ImageFormat.Png)
+        Dim Img As Image = Image.FromStream(Png)
+        Dim Data As New MemoryStream
+        Img.Save(Data, Img.RawFormat)
+        Dim Hash() As Byte = Security.Cryptography.MD5.Create().ComputeHash(Data.ToArray())
+        Assert.Equal(BitConverter.ToString(Hash).Replace("-", ""), MFC_GetImageMD5(Img))
+    End Sub
+
+    <Fact>
     Public Sub RndTextUsesItsCharacterSets()
         For Round As Integer = 1 To 20
             Assert.Matches("^[A-KMNP-Z][A-KMNP-Z2-9]{7}$", MFC_RndText(8, True))

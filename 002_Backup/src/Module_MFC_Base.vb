@@ -925,7 +925,7 @@ MFC_ProcessStart_Error:
         ' Place Corrubed Image into the Memory Stream 
         The_Image.Save(Buf, The_Image.RawFormat)
         ' Create a Byte() Buffer out of the memory stream 
-        Dim Inputbuffer() As Byte = Buf.GetBuffer
+        Dim Inputbuffer() As Byte = Buf.ToArray
         ' Dispose the used object (freeing resources) 
         Buf.Dispose()
 
