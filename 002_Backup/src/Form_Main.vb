@@ -37,17 +37,14 @@ Error_Handle:
                                ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo Error_Handle
         '---主体程序开始---
-        Dim Nothing_Value As Decimal = 0
-        Dim MagnumParameters(), OutputData, Loop_Index_Array As String      '命令行参数数组
+        Dim Command_Parameters() As String      '命令行参数数组
         Dim Loop_Index As Integer
-        MagnumParameters = System.Environment.GetCommandLineArgs()
-        OutputData = ""
-        Loop_Index_Array = ""
+        Command_Parameters = System.Environment.GetCommandLineArgs()
         ' Index 0 holds the program's own path, so only index 1, the first real argument, is taken
         ' as the scheme path; further arguments are ignored.
-        For Loop_Index = 0 To UBound(MagnumParameters, 1)
+        For Loop_Index = 0 To UBound(Command_Parameters, 1)
             If Loop_Index = 1 Then
-                Scheme_Path = MagnumParameters(Loop_Index).ToString.Trim()
+                Scheme_Path = Command_Parameters(Loop_Index).Trim()
             End If
         Next
         ' With no argument the path stays empty, and the program shows a notice and stops without
