@@ -790,7 +790,7 @@ MFC_ClipboardSetText_Error:
     ''' <param name="The_Text">表示时间的文本</param>
     ''' <returns>返回已被格式化的时间</returns>
     Public Function MFC_FormatDateTimeByText(ByVal The_Text As String) As String
-        On Error GoTo MFC_FormatDateTime_Error
+        On Error GoTo MFC_FormatDateTimeByText_Error
         MFC_FormatDateTimeByText = ""
 
         If IsDate(The_Text) = False Then Exit Function
@@ -804,7 +804,7 @@ MFC_ClipboardSetText_Error:
             Return Format(MaxDateTime, "yyyy-MM-dd HH:mm:ss")
         End If
 
-MFC_FormatDateTime_Error:
+MFC_FormatDateTimeByText_Error:
 
     End Function
 
@@ -892,14 +892,14 @@ MFC_ProcessStart_Error:
     ''' <returns>Boolean:成功返回 True,失败返回 False</returns>
     ''' <remarks></remarks>
     Public Function MFC_ProcessStartByArguments(ByVal FileName As String, ByVal Arguments As String, Optional ByVal Error_Prompt As Boolean = False) As Boolean
-        On Error GoTo MFC_ProcessStart_Error
+        On Error GoTo MFC_ProcessStartByArguments_Error
         Dim Error_Reason As String
         MFC_ProcessStartByArguments = False
 
         Process.Start(FileName, Arguments)
 
         Return True
-MFC_ProcessStart_Error:
+MFC_ProcessStartByArguments_Error:
 
         Error_Reason = Err.Description
         If Error_Prompt = True Then
