@@ -112,17 +112,14 @@ MFC_Dispose_Err:
     ''' </remarks>
     Public Function MFC_FreeComObject(ByRef The_Object As Object) As Boolean
         On Error GoTo MFC_FreeComObject_Err
-        Dim i As Integer
         MFC_FreeComObject = True
 
         If The_Object Is Nothing Then Exit Function
-        i = 1
         If System.Runtime.InteropServices.Marshal.IsComObject(The_Object) = True Then
             ' Each ReleaseComObject call drops one reference the runtime wrapper holds and returns
             ' the count still held. Looping until it reaches zero releases every reference this
             ' process took on the COM object, not just one.
             While System.Runtime.InteropServices.Marshal.ReleaseComObject(The_Object) > 0
-                i = i * 1
             End While
         End If
         The_Object = Nothing
@@ -660,8 +657,7 @@ MFC_ComputerName_Error:
 
         If TypeOf My.User.CurrentPrincipal Is Security.Principal.WindowsPrincipal Then
             Dim C() As String = Split(My.User.Name, "\")
-            Dim UserName As String = C(1)
-            Return UserName
+            Return C(1)
         Else
             Return My.User.Name
         End If
@@ -797,11 +793,11 @@ MFC_ClipboardSetText_Error:
 
         ' The text converts under the current culture. A value of exactly midnight is shown as
         ' date only, and any other time includes hours, minutes and seconds.
-        Dim MaxDateTime As DateTime = The_Text
-        If (Hour(MaxDateTime) = 0 And Minute(MaxDateTime) = 0 And Second(MaxDateTime) = 0) = True Then
-            Return Format(MaxDateTime, "yyyy-MM-dd")
+        Dim The_Date As DateTime = The_Text
+        If (Hour(The_Date) = 0 And Minute(The_Date) = 0 And Second(The_Date) = 0) = True Then
+            Return Format(The_Date, "yyyy-MM-dd")
         Else
-            Return Format(MaxDateTime, "yyyy-MM-dd HH:mm:ss")
+            Return Format(The_Date, "yyyy-MM-dd HH:mm:ss")
         End If
 
 MFC_FormatDateTimeByText_Error:
@@ -822,11 +818,10 @@ MFC_FormatDateTimeByText_Error:
 
         If IsDate(The_Date.ToString) = False Then Exit Function
 
-        Dim MaxDateTime As Date = The_Date
-        If (Hour(MaxDateTime) = 0 And Minute(MaxDateTime) = 0 And Second(MaxDateTime) = 0) = True Then
-            Return Format(MaxDateTime, "yyyy-MM-dd")
+        If (Hour(The_Date) = 0 And Minute(The_Date) = 0 And Second(The_Date) = 0) = True Then
+            Return Format(The_Date, "yyyy-MM-dd")
         Else
-            Return Format(MaxDateTime, "yyyy-MM-dd HH:mm:ss")
+            Return Format(The_Date, "yyyy-MM-dd HH:mm:ss")
         End If
 
 MFC_FormatDateTimeByDate_Error:
