@@ -251,26 +251,26 @@ MFC_RndText_Error:
     ''' <remarks></remarks>
     Public Function MFC_TextCompart(ByVal Text As String, ByVal Index As Integer, Optional ByVal CompartChar As String = ",") As String
         On Error GoTo MFC_TextCompart_Error
-        Dim ttp() As String
+        Dim Parts() As String
         MFC_TextCompart = ""
         ' Index is 1-based. Index 0 or less, or past the last piece, returns "". ("a,b,c", 2)
         ' returns "b". The split uses binary comparison, so case matters for CompartChar.
         If Index <= 0 Then Exit Function
 
-        ttp = Split(Text, CompartChar, , vbBinaryCompare)
+        Parts = Split(Text, CompartChar, , vbBinaryCompare)
 
-        If ttp.GetUpperBound(0) < 0 Then
-            ttp = Nothing
+        If Parts.GetUpperBound(0) < 0 Then
+            Parts = Nothing
             Exit Function
         End If
 
-        If Index - 1 > ttp.GetUpperBound(0) Then
-            ttp = Nothing
+        If Index - 1 > Parts.GetUpperBound(0) Then
+            Parts = Nothing
             Exit Function
         End If
 
-        MFC_TextCompart = ttp(Index - 1)
-        ttp = Nothing
+        MFC_TextCompart = Parts(Index - 1)
+        Parts = Nothing
 
         Exit Function
 MFC_TextCompart_Error:
@@ -913,7 +913,7 @@ MFC_ProcessStartByArguments_Error:
     Public Function MFC_GetImageMD5(ByRef The_Image As Image, Optional ByVal Error_Prompt As Boolean = False) As String
         On Error GoTo MFC_GetImageMD5_Error
         Dim Error_Reason As String
-        Dim MD5Share As String = ""
+        Dim MD5Text As String = ""
 
         ' Create an Instance of a MemoryStream 
         Dim Buf As IO.MemoryStream = New IO.MemoryStream
@@ -940,14 +940,14 @@ MFC_ProcessStartByArguments_Error:
             s.Append(Hash(j).ToString("x2"))
         Next
 
-        MD5Share = s.ToString.ToUpper
+        MD5Text = s.ToString.ToUpper
         Inputbuffer = Nothing
         Hash = Nothing
         Md5SP.Clear()
         ' MD5(1)=====================================================================================
         s = Nothing
 
-        Return MD5Share
+        Return MD5Text
 MFC_GetImageMD5_Error:
 
         Error_Reason = Err.Description
